@@ -89,7 +89,7 @@ Public Class DI5_SelectionList
     End Property
     Public WriteOnly Property diprop_EnableDisableDragDrop() As Boolean
         Set(ByVal Value As Boolean)
-            lstSel.AllowDrop = False
+            lstSel.AllowDrop = Value
         End Set
     End Property
     Public WriteOnly Property diprop_SetTextFormat() As String
@@ -146,10 +146,13 @@ Public Class DI5_SelectionList
                     sListItem = sListItem & slistField
                 Next
             Else
-                ' In hashtable mode the Tag keys are appended with no separator, so keys "3" and
-                ' "7" come back as "37".
+                ' In hashtable mode the rows give their Tag keys, so keys "3" and "7" come back as
+                ' "3{[~]}7".
                 For i = 0 To lstSel.Items.Count - 1
                     lst = lstSel.Items(i)
+                    If (sListItem.Length > 0) Then
+                        sListItem = sListItem & "{[~]}"
+                    End If
                     slistField = ""
                     slistField = lst.Tag
                     sListItem = sListItem & slistField
@@ -481,7 +484,7 @@ Public Class DI5_SelectionList
         End If
     End Sub
 
-    Private Sub Splitter1_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs)
+    Private Sub Splitter1_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Splitter1.Paint
         SetControlGradientEffect(CType(sender, Control), GRAD_EffectFor.BARS, e)
     End Sub
 #Region " Tool"    
@@ -837,7 +840,8 @@ Public Class DI5_SelectionList
         Try
             strConnectionString = New DataBase(ServerType, sFilename, dbpwd, "", "")
             oQuery = New Queries
-            oQuery.TablePrefix = TALMENEX.Database.SetTablePrefix(strConnectionString)
+            oQuery.TablePrefix = TALMENEX.Database.SetTablePrefix(strConnectionString) & "_"
+            oQuery.Language = "_" & strConnectionString.ExecuteScalar(oQuery.GetDefaultLanguages(oQuery.TablePrefix, False))
             TALMENEX.clsTALMENEX.CreateTables(strConnectionString, oQuery)
         Catch ex As Exception
             MsgBox(ex.ToString)
