@@ -30,6 +30,15 @@ Public Class TalmenexTests
         AddAll(".mdb")
         Assert.Equal(sMade, Tables(sFile))
         Assert.Equal(1, Sel.Items.Count)
+
+        ' A table lost to an earlier failure, and a new language, are made on the next add.
+        Using oDB As New DataBase(DBServerType.JET, sFile, "", "", "")
+            oDB.ExecuteNonQuery("DROP TABLE UT_Notes_Profile; INSERT INTO UT_Language (Language_Code) VALUES ('de')")
+        End Using
+        Child(Of Button)("btnselremoveall").PerformClick()
+        AddAll(".mdb")
+        Assert.Equal(sMade.Length + 5, Tables(sFile).Length)
+        Assert.Empty({"UT_Notes_Profile", "UT_Notes_de", "UT_Notes_Classification_de", "UT_Assistant_de", "UT_Assistant_eBook_de", "UT_Assistant_Topic_de"}.Except(Tables(sFile)))
     End Sub
 
     <Fact>

@@ -27,5 +27,19 @@ Public Class Database
 
     End Function
 
+    ''' <summary>
+    ''' Checks if the table 'sTblName' is created
+    ''' </summary>
+    ''' <param name="sTblName">Holds the table name</param>
+    ''' <returns>True, if the table is created else False</returns>
+    Public Shared Function IsTblExists(ByVal sTblName As String, ByVal oDBConnection As DI5_DB.DataBase) As Boolean
+        Try
+            ' The 1=2 filter matches no rows; only a missing table makes the query throw.
+            Return Not IsNothing(oDBConnection.ExecuteScalar("Select count(*) from " & sTblName & " where 1=2"))
+        Catch ex As Exception
+            Return False
+        End Try
+    End Function
+
 End Class
 End Namespace

@@ -14,8 +14,6 @@ Public Class clsAssistant
             Dim oDA_Queries As DI5_DAQuery.Queries = New DI5_DAQuery.Queries
 
             ' A new Queries object is built here and the prefix comes from the database plus "_".
-            ' It must equal the TablePrefix the create method uses, or creation is retried every
-            ' time.
             sTblPrefix = oDBConnection.ExecuteScalar(oDA_Queries.Import_Prefix()) & "_"
 
             ' Probes only the Assistant table of the first language row, so the other languages
@@ -62,38 +60,36 @@ Public Class clsAssistant
         Dim sAssistanteBooksEx As String = ""
         Dim AssistantTopicEx As String = ""
         Dim sTblPrefix As String = oDA_Queries.TablePrefix
-        ' Existence is checked before the Try, so a False here leads to a CREATE attempt for every
-        ' language.
-        If IsAssistantTblExists(oDBConnection) = False Then
-            Try
-                ' creates Assistant tables for all the languages
-                oDT_LngList = oDBConnection.ExtractDataView(oDA_Queries.GetDefaultLanguages(sTblPrefix, False))
-                Dim oDR_Lng As DataRowView
-                For Each oDR_Lng In oDT_LngList
-                    ' Example: prefix "P_" and code "EN" give P_Assistant_EN, P_Assistant_eBook_EN
-                    ' and P_Assistant_Topic_EN.
-                    sLngCode = "_" + oDR_Lng.Item("Language_Code").ToString
-                    sAssistant = sTblPrefix + "Assistant" + sLngCode
-                    sAssistanteBooksEx = sTblPrefix + "Assistant_eBook" + sLngCode
-                    AssistantTopicEx = sTblPrefix + "Assistant_Topic" + sLngCode
+        ' Each table is probed on its own, so a later run, after a failed one or a new language,
+        ' creates the tables that are missing.
+        Try
+            ' creates Assistant tables for all the languages
+            oDT_LngList = oDBConnection.ExtractDataView(oDA_Queries.GetDefaultLanguages(sTblPrefix, False))
+            Dim oDR_Lng As DataRowView
+            For Each oDR_Lng In oDT_LngList
+                ' Example: prefix "P_" and code "EN" give P_Assistant_EN, P_Assistant_eBook_EN
+                ' and P_Assistant_Topic_EN.
+                sLngCode = "_" + oDR_Lng.Item("Language_Code").ToString
+                sAssistant = sTblPrefix + "Assistant" + sLngCode
+                sAssistanteBooksEx = sTblPrefix + "Assistant_eBook" + sLngCode
+                AssistantTopicEx = sTblPrefix + "Assistant_Topic" + sLngCode
 
-                    'Create assistant eBook tbl in the sub tbl name
-                    oDBConnection.ExecuteNonQuery(oDA_Queries.CreateAssistantEBookTbl(sAssistanteBooksEx, False))
-                    'Create assistant tbl in the sub tbl name
-                    oDBConnection.ExecuteNonQuery(oDA_Queries.CreateAssistantTbl(sAssistant, False))
-                    'Create assistant Topic tbl in the sub tbl name
-                    oDBConnection.ExecuteNonQuery(oDA_Queries.CreateAssistantTopicTbl(AssistantTopicEx, False))
-                Next
+                'Create assistant eBook tbl in the sub tbl name
+                If Database.IsTblExists(sAssistanteBooksEx, oDBConnection) = False Then oDBConnection.ExecuteNonQuery(oDA_Queries.CreateAssistantEBookTbl(sAssistanteBooksEx, False))
+                'Create assistant tbl in the sub tbl name
+                If Database.IsTblExists(sAssistant, oDBConnection) = False Then oDBConnection.ExecuteNonQuery(oDA_Queries.CreateAssistantTbl(sAssistant, False))
+                'Create assistant Topic tbl in the sub tbl name
+                If Database.IsTblExists(AssistantTopicEx, oDBConnection) = False Then oDBConnection.ExecuteNonQuery(oDA_Queries.CreateAssistantTopicTbl(AssistantTopicEx, False))
+            Next
 
-            Catch ex As Exception
-                MsgBox(ex.ToString)
-            Finally
-                If Not IsNothing(oDT_LngList) Then
-                    oDT_LngList.Dispose()
-                    oDT_LngList = Nothing
-                End If
-            End Try
-        End If
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+        Finally
+            If Not IsNothing(oDT_LngList) Then
+                oDT_LngList.Dispose()
+                oDT_LngList = Nothing
+            End If
+        End Try
 
     End Sub
 

@@ -35,38 +35,36 @@ Public Class clsNotes
         ' Drops the first character of Language. This runs outside the Try, so an empty or Nothing
         ' Language throws to the caller.
         Dim sDefaultLng As String = oDA_Queries.Language.Substring(1)
-        ' Only Notes_Data is probed. If it exists, the profile and per-language tables are not
-        ' created, even when they are missing.
-        If IsNotesDataTblExists(sTblPrefix, oDBConnection) = False Then
-            Try
-                ' creates Notes Data table
-                oDBConnection.ExecuteNonQuery(oDA_Queries.CreateNotesData(False, sTblPrefix, sDefaultLng, -1))
-                ' creates Notes Profile table
-                oDBConnection.ExecuteNonQuery(oDA_Queries.CreateProfile(False, sTblPrefix, sDefaultLng, -1))
+        ' Each table is probed on its own, so a later run, after a failed one or a new language,
+        ' creates the tables that are missing.
+        Try
+            ' creates Notes Data table
+            If IsNotesDataTblExists(sTblPrefix, oDBConnection) = False Then oDBConnection.ExecuteNonQuery(oDA_Queries.CreateNotesData(False, sTblPrefix, sDefaultLng, -1))
+            ' creates Notes Profile table
+            If Database.IsTblExists(sTblPrefix & "Notes_Profile", oDBConnection) = False Then oDBConnection.ExecuteNonQuery(oDA_Queries.CreateProfile(False, sTblPrefix, sDefaultLng, -1))
 
-                ' creates notes and notes classification table for all the languages
-                oDT_LngList = oDBConnection.ExtractDataView(oDA_Queries.GetDefaultLanguages(sTblPrefix, False))
-                Dim oDR_Lng As DataRowView
-                ' A failing CREATE ends the loop. Remaining languages are skipped, and tables
-                ' already created stay.
-                For Each oDR_Lng In oDT_LngList
-                    sLngCode = oDR_Lng.Item("Language_Code").ToString
-                    ' creates notes table for each language
-                    oDBConnection.ExecuteNonQuery(oDA_Queries.CreateNotes(False, sTblPrefix, sLngCode, -1))
+            ' creates notes and notes classification table for all the languages
+            oDT_LngList = oDBConnection.ExtractDataView(oDA_Queries.GetDefaultLanguages(sTblPrefix, False))
+            Dim oDR_Lng As DataRowView
+            ' A failing CREATE ends the loop. Remaining languages are skipped, and tables
+            ' already created stay.
+            For Each oDR_Lng In oDT_LngList
+                sLngCode = oDR_Lng.Item("Language_Code").ToString
+                ' creates notes table for each language
+                If Database.IsTblExists(sTblPrefix & "Notes_" & sLngCode, oDBConnection) = False Then oDBConnection.ExecuteNonQuery(oDA_Queries.CreateNotes(False, sTblPrefix, sLngCode, -1))
 
-                    ' creates classification table for each language
-                    oDBConnection.ExecuteNonQuery(oDA_Queries.CreateClassification(False, sTblPrefix, sLngCode, -1))
-                Next
+                ' creates classification table for each language
+                If Database.IsTblExists(sTblPrefix & "Notes_Classification_" & sLngCode, oDBConnection) = False Then oDBConnection.ExecuteNonQuery(oDA_Queries.CreateClassification(False, sTblPrefix, sLngCode, -1))
+            Next
 
-            Catch ex As Exception
-                MsgBox(ex.ToString)
-            Finally
-                If Not IsNothing(oDT_LngList) Then
-                    oDT_LngList.Dispose()
-                    oDT_LngList = Nothing
-                End If
-            End Try
-        End If
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+        Finally
+            If Not IsNothing(oDT_LngList) Then
+                oDT_LngList.Dispose()
+                oDT_LngList = Nothing
+            End If
+        End Try
 
     End Sub
 
@@ -82,11 +80,16 @@ Public Class clsNotes
             ' The prefix is read from the database with "_" appended, whereas the create methods
             ' use oDA_Queries.TablePrefix. Both must name the same tables.
             sTblPrefix = oDT_DB.ExecuteScalar(oDA_Queries.Import_Prefix()) & "_"
-            ' If clearing Notes_Profile fails, Notes_Data is not cleared either.
+            ' Each table is cleared on its own, so a failure on Notes_Profile leaves Notes_Data
+            ' to be cleared.
             Try
                 'Clear Notes profile tbl
                 sTblName = sTblPrefix & "Notes_Profile"
                 oDT_DB.ExecuteNonQuery("Delete * from " & sTblName)
+            Catch ex As Exception
+
+            End Try
+            Try
                 'Clear Annotation tbl
                 sTblName = sTblPrefix & "Notes_Data"
                 oDT_DB.ExecuteNonQuery("Delete * from " & sTblName)
@@ -97,12 +100,15 @@ Public Class clsNotes
             Dim oDT_LngList As DataView = oDT_DB.ExtractDataView(oDA_Queries.GetDefaultLanguages(sTblPrefix, False))
             Dim oDR_Lng As DataRowView
             For Each oDR_Lng In oDT_LngList
-                ' The try is per language, so a missing table affects only that language. A
-                ' failure on Notes_ still skips its Notes_Classification.
+                ' The try is per table, so a missing table affects only that table.
                 Try
 
                     sTblName = sTblPrefix & "Notes_" & oDR_Lng.Item("Language_Code").ToString
                     oDT_DB.ExecuteNonQuery("Delete * from " & sTblName)
+                Catch ex As Exception
+
+                End Try
+                Try
 
                     sTblName = sTblPrefix & "Notes_Classification_" & oDR_Lng.Item("Language_Code").ToString
                     oDT_DB.ExecuteNonQuery("Delete * from " & sTblName)
