@@ -108,11 +108,12 @@ Public Class DI5_SelectionList
     End Property
     Public WriteOnly Property diprop_RTL() As Boolean
         Set(ByVal Value As Boolean)
+            ' The images are flipped only when the direction changes, so True then False restores
+            ' the original arrows.
+            Dim bFlip As Boolean = (mbRTL <> Value)
             mbRTL = Value
             set_RTL(Me)
-            ' The images are flipped on every True assignment and never flipped back. Setting True
-            ' twice restores the original arrows.
-            If mbRTL Then
+            If bFlip Then
                 Me.btnTrSelAll.Image.RotateFlip(System.Drawing.RotateFlipType.Rotate180FlipNone)
                 Me.btnAvlSelHighlighted.Image.RotateFlip(System.Drawing.RotateFlipType.Rotate180FlipNone)
                 Me.btnSelRemoveHighlighted.Image.RotateFlip(System.Drawing.RotateFlipType.Rotate180FlipNone)
@@ -760,10 +761,11 @@ Public Class DI5_SelectionList
 
                     If TypeOf oCtrl Is Panel Then CType(oCtrl, Panel).SuspendLayout()
 
-                    Dim lgr As New LinearGradientBrush(e.ClipRectangle, moGradColor_1, moGradColor_2, _
-                        LinearGradientMode.Horizontal)
+                    Using lgr As New LinearGradientBrush(e.ClipRectangle, moGradColor_1, moGradColor_2, _
+                        LinearGradientMode.Horizontal), oRegion As New Region(e.ClipRectangle)
 
-                    e.Graphics.FillRegion(lgr, New Region(e.ClipRectangle))
+                        e.Graphics.FillRegion(lgr, oRegion)
+                    End Using
 
                     If TypeOf oCtrl Is Splitter Then CType(oCtrl, Splitter).ResumeLayout()
 
@@ -780,10 +782,11 @@ Public Class DI5_SelectionList
 
                     CType(oCtrl, Panel).SuspendLayout()
 
-                    Dim lgr As New LinearGradientBrush(e.ClipRectangle, moGradColor_1, moGradColor_2, _
-                        LinearGradientMode.Vertical)
+                    Using lgr As New LinearGradientBrush(e.ClipRectangle, moGradColor_1, moGradColor_2, _
+                        LinearGradientMode.Vertical), oRegion As New Region(e.ClipRectangle)
 
-                    e.Graphics.FillRegion(lgr, New Region(e.ClipRectangle))
+                        e.Graphics.FillRegion(lgr, oRegion)
+                    End Using
 
                     CType(oCtrl, Panel).ResumeLayout()
 
@@ -821,8 +824,8 @@ Public Class DI5_SelectionList
 
             Next
         End With
-        ' This runs at every level of the recursion and mirrors the splitter whatever mbRTL holds.
-        Splitter1.Mirrored = True
+        ' This runs at every level of the recursion and mirrors the splitter as mbRTL holds.
+        Splitter1.Mirrored = mbRTL
     End Sub
 
     Sub CreateTblsForTALMENEX(ByVal sFilename As String)
@@ -831,7 +834,7 @@ Public Class DI5_SelectionList
         ' a message box and are not rethrown.
         If Not IsDevInfo5Database(sFilename) Then Exit Sub
 
-        Dim strConnectionString As DataBase
+        Dim strConnectionString As DataBase = Nothing
         Dim oQuery As Queries
 
         Const dbpwd As String = "<database-password>"
@@ -872,6 +875,7 @@ Public Class DI5_SelectionList
 
         Dim item As DataRowView
         Dim o_lang_DataView As Data.DataView
+        Dim strConnectionString As DataBase = Nothing
 
         sTblCustDBAvlDbs = ""
         bIsDevInfo5Database = True
@@ -879,7 +883,7 @@ Public Class DI5_SelectionList
 
         Try
             oQuery = New Queries
-            Dim strConnectionString As New DataBase(DBServerType.JET, sSrcFile, sDBPwd, "", "")
+            strConnectionString = New DataBase(DBServerType.JET, sSrcFile, sDBPwd, "", "")
 
             ' The default-languages query is built from the database's import prefix followed by
             ' "_".
@@ -905,6 +909,10 @@ Public Class DI5_SelectionList
             bIsDevInfo5Database = True
         Catch ex As Exception
             bIsDevInfo5Database = False
+        Finally
+            ' The early returns and errors above leave these open.
+            If Not IsNothing(o_lang_DataView) Then o_lang_DataView.Dispose()
+            If Not IsNothing(strConnectionString) Then strConnectionString.Dispose()
         End Try
 
         Return bIsDevInfo5Database
