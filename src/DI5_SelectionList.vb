@@ -139,7 +139,6 @@ Public Class DI5_SelectionList
                     If (sListItem.Length > 0) Then
                         sListItem = sListItem & "{[~]}"
                     End If
-                    slistField = ""
                     slistField = lst.Text
                     For j = 1 To lst.SubItems.Count - 1
                         slistField = slistField & "{}" & lst.SubItems(j).Text
@@ -154,7 +153,6 @@ Public Class DI5_SelectionList
                     If (sListItem.Length > 0) Then
                         sListItem = sListItem & "{[~]}"
                     End If
-                    slistField = ""
                     slistField = lst.Tag
                     sListItem = sListItem & slistField
                 Next
@@ -277,15 +275,13 @@ Public Class DI5_SelectionList
     ''' </summary>
     Public WriteOnly Property diprop_MultiSelect() As Boolean
         Set(ByVal Value As Boolean)
-            Dim btnLocation As New Point
             m_multiRows = Value
             Me.lstAvl.MultiSelect = Value
             If Not Value Then
                 Me.btnTrSelAll.Visible = False
                 Me.btnselremoveall.Visible = False
 
-                btnLocation = Me.btnselremoveall.Location
-                Me.btnSelRemoveHighlighted.Location = btnLocation
+                Me.btnSelRemoveHighlighted.Location = Me.btnselremoveall.Location
             End If
         End Set
     End Property
@@ -345,8 +341,6 @@ Public Class DI5_SelectionList
     End Property
     Public WriteOnly Property diprop_SetSelectedItems() As String
         Set(ByVal Value As String)
-            Dim sListItem As String = ""
-            sListItem = Value
             ' Adds display text only, with no Tag and no duplicate check, so path and hashtable
             ' read-back give empty values for these rows.
             lstSel.Items.Add(Value)
@@ -362,7 +356,6 @@ Public Class DI5_SelectionList
             slistField = ""
             For i = 0 To lstSel.Items.Count - 1
                 lst = lstSel.Items(i)
-                slistField = ""
                 slistField = lst.Tag
                 If (sListItem.Length > 0) Then
                     sListItem = sListItem & "{[~]}"
@@ -569,7 +562,6 @@ Public Class DI5_SelectionList
         Dim i, k As Integer
         Dim itemAvl As ListViewItem
         Dim itemSel As ListViewItem
-        Dim sField As String = "SelectedItems"
 
         If Not bisHashTable Then
             For i = 0 To lstAvl.SelectedItems.Count - 1
@@ -598,7 +590,7 @@ Public Class DI5_SelectionList
                     ' address must already be set.
                     itemSel = lstSel.Items.Add(itemAvl)
                     If mbCreateTALMENEXTbls Then
-                        If m_ext.ToString.ToLower = ".mdb" Or m_ext.ToString.ToLower = ".tpl" Then
+                        If m_ext.ToLower = ".mdb" Or m_ext.ToLower = ".tpl" Then
                             Dim filename As String = msFileFullName & "\" & itemAvl.Text
                             CreateTblsForTALMENEX(filename)
                         End If
@@ -878,7 +870,6 @@ Public Class DI5_SelectionList
         Dim strConnectionString As DataBase = Nothing
 
         sTblCustDBAvlDbs = ""
-        bIsDevInfo5Database = True
         sDBPwd = "<database-password>"
 
         Try

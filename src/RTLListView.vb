@@ -26,8 +26,7 @@ Public Class RTLListView
 
     Protected Overrides ReadOnly Property CreateParams() As CreateParams
         Get
-            Dim Params As New CreateParams
-            Params = MyBase.CreateParams
+            Dim Params As CreateParams = MyBase.CreateParams
             ' CreateParams is read when the handle is created, so the mirrored layout takes effect
             ' only on handle creation or recreation.
             If Mirrored Then Params.ExStyle = Params.ExStyle Or WS_EX_LAYOUTRTL

@@ -23,8 +23,7 @@ Public Class RTLPanel
 
     Protected Overrides ReadOnly Property CreateParams() As CreateParams
         Get
-            Dim Cp As New CreateParams
-            Cp = MyBase.CreateParams
+            Dim Cp As CreateParams = MyBase.CreateParams
             ' Mirroring is skipped in design mode, so the designer shows the normal layout.
             If Me.Mirrored AndAlso Not Me.DesignMode Then
                 ' WS_EX_NOINHERITLAYOUT keeps child windows from inheriting the mirrored layout.

@@ -26,8 +26,7 @@ Public Class RTLSplitter
 
     Protected Overrides ReadOnly Property CreateParams() As CreateParams
         Get
-            Dim Params As New CreateParams
-            Params = MyBase.CreateParams
+            Dim Params As CreateParams = MyBase.CreateParams
             ' There is no design-mode check here, unlike RTLPanel. The style is applied only when
             ' the handle is created.
             If Mirrored Then Params.ExStyle = Params.ExStyle Or WS_EX_LAYOUTRTL

@@ -28,7 +28,6 @@ Public Class clsIcons
     ''' <param name="oDBConnection">Holds the reference to the database object.</param>
     ''' <param name="oDA_Queries">Holds the reference to data access queries object.</param>
     Public Shared Sub CreateIconsTblsForAllLngs(ByVal oDBConnection As DI5_DB.DataBase, ByVal oDA_Queries As DI5_DAQuery.Queries)
-        Dim sLngCode As String = ""
         Dim sTblPrefix As String = oDA_Queries.TablePrefix
         ' Any probe error, not just a missing table, leads to a CREATE attempt. If that attempt
         ' fails, its error is shown and not rethrown.
