@@ -21,7 +21,7 @@ Public Class DI5_SelectionList
     Dim mArrLang() As String
     Dim m_ext As String = ".mdb"
     Dim msTextFormat As String = ""
-    Dim msFileFullName As String = ""
+    Dim msFolder As String = ""
     Dim msAvlCap As String = "Available"
     Dim msSelCap As String = "Selected"
     Dim msFiles As String = "Files"
@@ -180,19 +180,19 @@ Public Class DI5_SelectionList
     Public WriteOnly Property diprop_Address() As String
         Set(ByVal Value As String)
 
-            Dim pragrm() As String
+            Dim sExcludedNames() As String
 
             ' The filter is a comma list of whole file names to leave out. Entries are lowercased
             ' but not trimmed, so "a.mdb, b.mdb" excludes only a.mdb.
             If _FileFilter.Length > 0 Then
-                pragrm = _FileFilter.ToLower.Split(",")
+                sExcludedNames = _FileFilter.ToLower.Split(",")
             End If
 
             Dim dir As IO.DirectoryInfo
-            Dim list As ListViewItem
+            Dim item As ListViewItem
             Dim fi As IO.FileInfo
 
-            msFileFullName = Value
+            msFolder = Value
 
             ' An empty address only resets the lists and shows the captions without counts. A
             ' folder that does not exist resets the lists and then throws
@@ -209,8 +209,8 @@ Public Class DI5_SelectionList
                         ' The comparison includes the dot and ignores case, so the extension must
                         ' be given as ".mdb", not "mdb".
                         If fi.Extension.ToLower = m_ext.ToLower Then
-                            If Not IsNothing(pragrm) Then
-                                If Array.IndexOf(pragrm, fi.Name.ToLower) >= 0 Then
+                            If Not IsNothing(sExcludedNames) Then
+                                If Array.IndexOf(sExcludedNames, fi.Name.ToLower) >= 0 Then
                                     Continue For
                                 End If
                             End If
@@ -221,24 +221,24 @@ Public Class DI5_SelectionList
                                 ' starting with it, ignoring case.
                                 If msTextFormat.ToLower = "mdb" Then
 
-                                    list = New ListViewItem
-                                    list.Text = fi.Name
-                                    list.Tag = fi.FullName
-                                    lstAvl.Items.Add(list)
+                                    item = New ListViewItem
+                                    item.Text = fi.Name
+                                    item.Tag = fi.FullName
+                                    lstAvl.Items.Add(item)
 
                                 ElseIf fi.Name.ToLower.IndexOf(msTextFormat.ToLower()) = 0 Then
 
-                                    list = New ListViewItem
-                                    list.Text = fi.Name
-                                    list.Tag = fi.FullName
-                                    lstAvl.Items.Add(list)
+                                    item = New ListViewItem
+                                    item.Text = fi.Name
+                                    item.Tag = fi.FullName
+                                    lstAvl.Items.Add(item)
 
                                 ElseIf msTextFormat.ToLower() = "xml" Then
 
-                                    list = New ListViewItem
-                                    list.Text = fi.Name
-                                    list.Tag = fi.FullName
-                                    lstAvl.Items.Add(list)
+                                    item = New ListViewItem
+                                    item.Text = fi.Name
+                                    item.Tag = fi.FullName
+                                    lstAvl.Items.Add(item)
 
                                 End If
 
@@ -392,7 +392,7 @@ Public Class DI5_SelectionList
 #End Region
 
 #Region "Handles"
-    Private Sub UserControl1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub DI5_SelectionList_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         SetLists()
     End Sub
 
@@ -558,7 +558,7 @@ Public Class DI5_SelectionList
    
     Private Sub AddToSel()
 
-        Dim exitSub As Boolean = False
+        Dim bDuplicate As Boolean = False
         Dim i, k As Integer
         Dim itemAvl As ListViewItem
         Dim itemSel As ListViewItem
@@ -575,23 +575,23 @@ Public Class DI5_SelectionList
                 If m_multiRows = False Then
                     lstSel.Items.Clear()
                 End If
-                exitSub = False
+                bDuplicate = False
                 For k = 0 To lstSel.Items.Count - 1
                     ' Duplicates are matched on display text ignoring case, so two names that
                     ' differ only in case count as one entry.
                     If lstSel.Items(k).Text.ToLower = itemAvl.Text.ToLower Then
-                        exitSub = True
+                        bDuplicate = True
                         Exit For
                     End If
                 Next
-                If exitSub = False Then
+                If bDuplicate = False Then
                     ' Tables are prepared only when the extension is .mdb or .tpl. The path is the
                     ' folder last given to diprop_Address joined with the item text, so that
                     ' address must already be set.
                     itemSel = lstSel.Items.Add(itemAvl)
                     If mbCreateTALMENEXTbls Then
                         If m_ext.ToLower = ".mdb" Or m_ext.ToLower = ".tpl" Then
-                            Dim filename As String = msFileFullName & "\" & itemAvl.Text
+                            Dim filename As String = msFolder & "\" & itemAvl.Text
                             CreateTblsForTALMENEX(filename)
                         End If
                     End If
@@ -608,14 +608,14 @@ Public Class DI5_SelectionList
                 If m_multiRows = False Then
                     lstSel.Items.Clear()
                 End If
-                exitSub = False
+                bDuplicate = False
                 For k = 0 To lstSel.Items.Count - 1
                     If lstSel.Items(k).Text.ToLower = itemAvl.Text.ToLower Then
-                        exitSub = True
+                        bDuplicate = True
                         Exit For
                     End If
                 Next
-                If exitSub = False Then
+                If bDuplicate = False Then
 
                     ' A fresh item's subitem collection holds just the item itself, so this loop
                     ' adds one row per new entry.
@@ -677,9 +677,9 @@ Public Class DI5_SelectionList
         tool.SetToolTip(btnSelRemoveHighlighted, msTipRemSel)
 
     End Sub
-    Private Sub SelectDeselectall(ByVal bselect As Boolean, ByVal bLstview As Boolean)
+    Private Sub SelectDeselectall(ByVal bselect As Boolean, ByVal bAvl As Boolean)
         Dim i As Integer
-        If bLstview Then
+        If bAvl Then
             For i = 0 To lstAvl.Items.Count - 1
                 lstAvl.Items(i).Selected = bselect
             Next
@@ -826,25 +826,25 @@ Public Class DI5_SelectionList
         ' a message box and are not rethrown.
         If Not IsDevInfo5Database(sFilename) Then Exit Sub
 
-        Dim strConnectionString As DataBase = Nothing
+        Dim oDB As DataBase = Nothing
         Dim oQuery As Queries
 
         Const dbpwd As String = "<database-password>"
         Const ServerType As DBServerType = DBServerType.JET
 
         Try
-            strConnectionString = New DataBase(ServerType, sFilename, dbpwd, "", "")
+            oDB = New DataBase(ServerType, sFilename, dbpwd, "", "")
             oQuery = New Queries
-            oQuery.TablePrefix = TALMENEX.Database.SetTablePrefix(strConnectionString) & "_"
-            oQuery.Language = "_" & strConnectionString.ExecuteScalar(oQuery.GetDefaultLanguages(oQuery.TablePrefix, False))
-            TALMENEX.clsTALMENEX.CreateTables(strConnectionString, oQuery)
+            oQuery.TablePrefix = TALMENEX.Database.SetTablePrefix(oDB) & "_"
+            oQuery.Language = "_" & oDB.ExecuteScalar(oQuery.GetDefaultLanguages(oQuery.TablePrefix, False))
+            TALMENEX.clsTALMENEX.CreateTables(oDB, oQuery)
         Catch ex As Exception
             MsgBox(ex.ToString)
         Finally
             ' The connection is disposed here whether table creation succeeds or fails.
-            If Not IsNothing(strConnectionString) Then
-                strConnectionString.Dispose()
-                strConnectionString = Nothing
+            If Not IsNothing(oDB) Then
+                oDB.Dispose()
+                oDB = Nothing
             End If
             If Not IsNothing(oQuery) Then
                 oQuery = Nothing
@@ -867,23 +867,23 @@ Public Class DI5_SelectionList
 
         Dim item As DataRowView
         Dim o_lang_DataView As Data.DataView
-        Dim strConnectionString As DataBase = Nothing
+        Dim oDB As DataBase = Nothing
 
         sTblCustDBAvlDbs = ""
         sDBPwd = "<database-password>"
 
         Try
             oQuery = New Queries
-            strConnectionString = New DataBase(DBServerType.JET, sSrcFile, sDBPwd, "", "")
+            oDB = New DataBase(DBServerType.JET, sSrcFile, sDBPwd, "", "")
 
             ' The default-languages query is built from the database's import prefix followed by
             ' "_".
-            o_lang_DataView = strConnectionString.ExtractDataView(oQuery.GetDefaultLanguages((strConnectionString.ExecuteScalar(oQuery.Import_Prefix())) & "_", False))
+            o_lang_DataView = oDB.ExtractDataView(oQuery.GetDefaultLanguages((oDB.ExecuteScalar(oQuery.Import_Prefix())) & "_", False))
             For Each item In o_lang_DataView
                 sTblCustDBAvlDbs = "DB_Available_Databases"
 
                 Try
-                    If strConnectionString.ExecuteScalar("SELECT count(*) FROM " & sTblCustDBAvlDbs & " WHERE 1=1") Is Nothing Then
+                    If oDB.ExecuteScalar("SELECT count(*) FROM " & sTblCustDBAvlDbs & " WHERE 1=1") Is Nothing Then
                         bIsDevInfo5Database = False
                         Return bIsDevInfo5Database
                     End If
@@ -894,8 +894,8 @@ Public Class DI5_SelectionList
             Next
             o_lang_DataView.Dispose()
             o_lang_DataView = Nothing
-            strConnectionString.Dispose()
-            strConnectionString = Nothing
+            oDB.Dispose()
+            oDB = Nothing
 
             bIsDevInfo5Database = True
         Catch ex As Exception
@@ -903,7 +903,7 @@ Public Class DI5_SelectionList
         Finally
             ' The early returns and errors above leave these open.
             If Not IsNothing(o_lang_DataView) Then o_lang_DataView.Dispose()
-            If Not IsNothing(strConnectionString) Then strConnectionString.Dispose()
+            If Not IsNothing(oDB) Then oDB.Dispose()
         End Try
 
         Return bIsDevInfo5Database
