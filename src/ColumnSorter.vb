@@ -26,10 +26,10 @@ Public Class ColumnSorter
     ''' <summary>
     '''  Method for list view sorting
     ''' </summary>
-    ''' <param name="p_Actual">Object variable</param>
-    ''' <param name="p_Desried">Object variable</param>
+    ''' <param name="p_First">Object variable</param>
+    ''' <param name="p_Second">Object variable</param>
     ''' <returns>Integers</returns>
-    Public Function Compare(ByVal p_Actual As Object, ByVal p_Desried As Object) As Integer Implements IComparer.Compare
+    Public Function Compare(ByVal p_First As Object, ByVal p_Second As Object) As Integer Implements IComparer.Compare
 
         Try
             ' Descending is done by swapping the arguments. Any order other than Ascending,
@@ -37,14 +37,14 @@ Public Class ColumnSorter
             If m_SortOrder = SortOrder.Ascending Then
                 ' If an item is not a ListViewItem or lacks the column, the function ends with the
                 ' default 0, so the items count as equal.
-                If TypeOf p_Actual Is ListViewItem Then
+                If TypeOf p_First Is ListViewItem Then
                     ' This is a culture-sensitive text comparison, so numbers sort as text: "10"
                     ' comes before "9".
-                    Return String.Compare(CType(p_Actual, ListViewItem).SubItems(m_CurrentColumn).Text, CType(p_Desried, ListViewItem).SubItems(m_CurrentColumn).Text)
+                    Return String.Compare(CType(p_First, ListViewItem).SubItems(m_CurrentColumn).Text, CType(p_Second, ListViewItem).SubItems(m_CurrentColumn).Text)
                 End If
             Else
-                If TypeOf p_Actual Is ListViewItem Then
-                    Return String.Compare(CType(p_Desried, ListViewItem).SubItems(m_CurrentColumn).Text, CType(p_Actual, ListViewItem).SubItems(m_CurrentColumn).Text)
+                If TypeOf p_First Is ListViewItem Then
+                    Return String.Compare(CType(p_Second, ListViewItem).SubItems(m_CurrentColumn).Text, CType(p_First, ListViewItem).SubItems(m_CurrentColumn).Text)
                 End If
             End If
         Catch ex As Exception

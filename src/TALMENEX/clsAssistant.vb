@@ -57,8 +57,8 @@ Public Class clsAssistant
         Dim oDT_LngList As DataView = Nothing
         Dim sLngCode As String = ""
         Dim sAssistant As String = ""
-        Dim sAssistanteBooksEx As String = ""
-        Dim AssistantTopicEx As String = ""
+        Dim sAssistantEBook As String = ""
+        Dim sAssistantTopic As String = ""
         Dim sTblPrefix As String = oDA_Queries.TablePrefix
         ' Each table is probed on its own, so a later run, after a failed one or a new language,
         ' creates the tables that are missing.
@@ -71,15 +71,15 @@ Public Class clsAssistant
                 ' and P_Assistant_Topic_EN.
                 sLngCode = "_" + oDR_Lng.Item("Language_Code").ToString
                 sAssistant = sTblPrefix + "Assistant" + sLngCode
-                sAssistanteBooksEx = sTblPrefix + "Assistant_eBook" + sLngCode
-                AssistantTopicEx = sTblPrefix + "Assistant_Topic" + sLngCode
+                sAssistantEBook = sTblPrefix + "Assistant_eBook" + sLngCode
+                sAssistantTopic = sTblPrefix + "Assistant_Topic" + sLngCode
 
                 'Create assistant eBook tbl in the sub tbl name
-                If Database.IsTblExists(sAssistanteBooksEx, oDBConnection) = False Then oDBConnection.ExecuteNonQuery(oDA_Queries.CreateAssistantEBookTbl(sAssistanteBooksEx, False))
+                If Database.IsTblExists(sAssistantEBook, oDBConnection) = False Then oDBConnection.ExecuteNonQuery(oDA_Queries.CreateAssistantEBookTbl(sAssistantEBook, False))
                 'Create assistant tbl in the sub tbl name
                 If Database.IsTblExists(sAssistant, oDBConnection) = False Then oDBConnection.ExecuteNonQuery(oDA_Queries.CreateAssistantTbl(sAssistant, False))
                 'Create assistant Topic tbl in the sub tbl name
-                If Database.IsTblExists(AssistantTopicEx, oDBConnection) = False Then oDBConnection.ExecuteNonQuery(oDA_Queries.CreateAssistantTopicTbl(AssistantTopicEx, False))
+                If Database.IsTblExists(sAssistantTopic, oDBConnection) = False Then oDBConnection.ExecuteNonQuery(oDA_Queries.CreateAssistantTopicTbl(sAssistantTopic, False))
             Next
 
         Catch ex As Exception

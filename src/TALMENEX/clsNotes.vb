@@ -71,47 +71,47 @@ Public Class clsNotes
     ''' <summary>
     ''' Clears all data at table prefix level in Notes, Notes_Profile, Notes_Data and Notes_Classification tables for all languages
     ''' </summary>
-    ''' <param name="oDT_DB">Data handle of database file</param>
+    ''' <param name="oDBConnection">Data handle of database file</param>
     ''' <param name="oDA_Queries">Holds the reference to data access queries object.</param>
-    Public Shared Sub ClearNotesTbls(ByRef oDT_DB As DI5_DB.DataBase, ByRef oDA_Queries As DI5_DAQuery.Queries)
+    Public Shared Sub ClearNotesTbls(ByRef oDBConnection As DI5_DB.DataBase, ByRef oDA_Queries As DI5_DAQuery.Queries)
         Dim sTblName As String = ""
         Dim sTblPrefix As String = ""
         Try
             ' The prefix is read from the database with "_" appended, whereas the create methods
             ' use oDA_Queries.TablePrefix. Both must name the same tables.
-            sTblPrefix = oDT_DB.ExecuteScalar(oDA_Queries.Import_Prefix()) & "_"
+            sTblPrefix = oDBConnection.ExecuteScalar(oDA_Queries.Import_Prefix()) & "_"
             ' Each table is cleared on its own, so a failure on Notes_Profile leaves Notes_Data
             ' to be cleared.
             Try
                 'Clear Notes profile tbl
                 sTblName = sTblPrefix & "Notes_Profile"
-                oDT_DB.ExecuteNonQuery("Delete * from " & sTblName)
+                oDBConnection.ExecuteNonQuery("Delete * from " & sTblName)
             Catch ex As Exception
 
             End Try
             Try
                 'Clear Annotation tbl
                 sTblName = sTblPrefix & "Notes_Data"
-                oDT_DB.ExecuteNonQuery("Delete * from " & sTblName)
+                oDBConnection.ExecuteNonQuery("Delete * from " & sTblName)
             Catch ex As Exception
 
             End Try
             'Clear Annotation for each language
-            Dim oDT_LngList As DataView = oDT_DB.ExtractDataView(oDA_Queries.GetDefaultLanguages(sTblPrefix, False))
+            Dim oDT_LngList As DataView = oDBConnection.ExtractDataView(oDA_Queries.GetDefaultLanguages(sTblPrefix, False))
             Dim oDR_Lng As DataRowView
             For Each oDR_Lng In oDT_LngList
                 ' The try is per table, so a missing table affects only that table.
                 Try
 
                     sTblName = sTblPrefix & "Notes_" & oDR_Lng.Item("Language_Code").ToString
-                    oDT_DB.ExecuteNonQuery("Delete * from " & sTblName)
+                    oDBConnection.ExecuteNonQuery("Delete * from " & sTblName)
                 Catch ex As Exception
 
                 End Try
                 Try
 
                     sTblName = sTblPrefix & "Notes_Classification_" & oDR_Lng.Item("Language_Code").ToString
-                    oDT_DB.ExecuteNonQuery("Delete * from " & sTblName)
+                    oDBConnection.ExecuteNonQuery("Delete * from " & sTblName)
 
                 Catch ex As Exception
 
