@@ -892,16 +892,12 @@ Public Class DI5_SelectionList
                     Return bIsDevInfo5Database
                 End Try
             Next
-            o_lang_DataView.Dispose()
-            o_lang_DataView = Nothing
-            oDB.Dispose()
-            oDB = Nothing
 
             bIsDevInfo5Database = True
         Catch ex As Exception
             bIsDevInfo5Database = False
         Finally
-            ' The early returns and errors above leave these open.
+            ' Disposed here on every path, the early returns and errors included.
             If Not IsNothing(o_lang_DataView) Then o_lang_DataView.Dispose()
             If Not IsNothing(oDB) Then oDB.Dispose()
         End Try
