@@ -113,6 +113,7 @@ Public Class DI5_SelectionList
             Dim bFlip As Boolean = (mbRTL <> Value)
             mbRTL = Value
             set_RTL(Me)
+            Splitter1.Mirrored = mbRTL
             If bFlip Then
                 Me.btnTrSelAll.Image.RotateFlip(System.Drawing.RotateFlipType.Rotate180FlipNone)
                 Me.btnAvlSelHighlighted.Image.RotateFlip(System.Drawing.RotateFlipType.Rotate180FlipNone)
@@ -816,8 +817,6 @@ Public Class DI5_SelectionList
 
             Next
         End With
-        ' This runs at every level of the recursion and mirrors the splitter as mbRTL holds.
-        Splitter1.Mirrored = mbRTL
     End Sub
 
     Sub CreateTblsForTALMENEX(ByVal sFilename As String)
